@@ -1,0 +1,45 @@
+Public Class ListViewSorter
+    Implements System.Collections.IComparer
+    Public UserSortOrder As System.Windows.Forms.SortOrder
+    Public UserSortColumn As Integer
+    Public Sub New(ByVal SortColumn As Integer, ByVal SOrder As System.Windows.Forms.SortOrder)
+        UserSortColumn = SortColumn
+        UserSortOrder = SOrder
+    End Sub 'New
+    Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+        Dim ListViewX, ListViewY As ListViewItem
+        ' Cast the objects to be compared to ListViewItem objects.
+        ListViewX = CType(x, ListViewItem)
+        ListViewY = CType(y, ListViewItem)
+        Dim CompareofValue, ValueofCompare As String
+        If UserSortColumn = 0 Then
+            CompareofValue = ListViewX.Text
+            ValueofCompare = ListViewY.Text
+        Else
+            ' Column 0 means the item's own Text. Any other index must be below the row's SubItems
+            ' count, or this throws.
+            CompareofValue = ListViewX.SubItems(UserSortColumn).ToString
+            ValueofCompare = ListViewY.SubItems(UserSortColumn).ToString
+        End If
+        If (CompareofValue = ValueofCompare) Then
+            Return 0
+        ElseIf (CompareofValue > ValueofCompare) Then
+            If (UserSortOrder = SortOrder.Ascending) Then
+                Return 1
+            ElseIf UserSortOrder = SortOrder.Descending Then
+                Return -1
+            Else
+                ' With SortOrder.None every pair counts as equal, so no order is imposed.
+                Return 0
+            End If
+        ElseIf (CompareofValue < ValueofCompare) Then
+            If (UserSortOrder = SortOrder.Ascending) Then
+                Return -1
+            ElseIf UserSortOrder = SortOrder.Descending Then
+                Return 1
+            Else
+                Return 0
+            End If
+        End If
+    End Function 'IComparer.Compare
+End Class 'ListViewSorter
