@@ -1,0 +1,69 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program's window as a user would: through its named controls, and through the
+''' protected On... methods that a mouse or key raises.
+''' </summary>
+Public Module Window
+
+    Public Sub Setting(ByVal Name As String, ByVal Value As String)
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\Mu Skiner").SetValue(Name, Value)
+    End Sub
+
+    Public Function Setting(ByVal Name As String) As String
+        Return My.Computer.Registry.CurrentUser.OpenSubKey("Software\Mu Skiner").GetValue(Name)
+    End Function
+
+    ''' <summary>
+    ''' A new empty folder, and the settings a test starts from: English, all files shown, and
+    ''' the window opening on that folder.
+    ''' </summary>
+    Public Function NewFolder() As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "MuSkinerTest" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Setting("StartFolder", Folder)
+        Setting("Language", "English")
+        Setting("ShowOnlyMuFiles", "False")
+        Setting("MuToImg", "ConSame")
+        Setting("ImgToMu", "ConSame")
+        Return Folder
+    End Function
+
+    Public Function Open() As MuSkiner
+        Dim Form As New MuSkiner
+        Form.Show()
+        Application.DoEvents()
+        Return Form
+    End Function
+
+    Public Function Find(Of T As Control)(ByVal Form As Control, ByVal Name As String) As T
+        Return CType(Form.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Public Function List(ByVal Form As MuSkiner) As ListView
+        Return Find(Of ListView)(Form, "ListaItems")
+    End Function
+
+    Public Function Names(ByVal Form As MuSkiner) As String()
+        Return (From Item As ListViewItem In List(Form).Items Select Item.Text).ToArray
+    End Function
+
+    ''' <summary>
+    ''' Selects exactly the items with these names, as a click and Ctrl+clicks would.
+    ''' </summary>
+    Public Sub SelectItems(ByVal Form As MuSkiner, ByVal ParamArray ItemNames As String())
+        For Each Item As ListViewItem In List(Form).Items
+            Item.Selected = ItemNames.Contains(Item.Text)
+        Next
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Raise(ByVal Target As Control, ByVal Method As String, ByVal Args As EventArgs)
+        Target.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {Args})
+    End Sub
+
+    Public Function MenuItem(ByVal Form As MuSkiner, ByVal Name As String) As ToolStripMenuItem
+        Return CType(Form.MainMenuStrip.Items.Find(Name, True)(0), ToolStripMenuItem)
+    End Function
+End Module
