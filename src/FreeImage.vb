@@ -6,7 +6,7 @@ Public Class FreeImage
     Implements IDisposable
     ' FreeImage Object
     Private Const DIB_RGB_COLORS As Integer = 0
-    Private cFIBImage As Integer
+    Private cFIBImage As IntPtr
     Private cIPrStream As IntPtr
 
     ' API Functions
@@ -39,19 +39,19 @@ Public Class FreeImage
         FIF_XPM = 2
     End Enum
 
-    Private Declare Function FreeImage_Load Lib "FreeImage.dll" (ByVal format As FIF, ByVal filename As String, ByVal flags As Integer) As Integer
-    Public Declare Sub FreeImage_Unload Lib "FreeImage.dll" (ByVal dib As Integer)
-    Private Declare Function FreeImage_LoadFromMemory Lib "FreeImage.dll" (ByVal format As FIF, ByVal stream As IntPtr, ByVal flags As Integer) As Integer
+    Private Declare Function FreeImage_Load Lib "FreeImage.dll" (ByVal format As FIF, ByVal filename As String, ByVal flags As Integer) As IntPtr
+    Public Declare Sub FreeImage_Unload Lib "FreeImage.dll" (ByVal dib As IntPtr)
+    Private Declare Function FreeImage_LoadFromMemory Lib "FreeImage.dll" (ByVal format As FIF, ByVal stream As IntPtr, ByVal flags As Integer) As IntPtr
     Private Declare Function FreeImage_OpenMemory Lib "FreeImage.dll" (ByVal data As IntPtr, ByVal size As Integer) As IntPtr
     Private Declare Sub FreeImage_CloseMemory Lib "FreeImage.dll" (ByVal stream As IntPtr)
-    Private Declare Function FreeImage_GetWidth Lib "FreeImage.dll" (ByVal dib As Integer) As UInt32
-    Private Declare Function FreeImage_GetHeight Lib "FreeImage.dll" (ByVal dib As Integer) As UInt32
-    Private Declare Function FreeImage_GetBits Lib "FreeImage.dll" (ByVal dib As Integer) As IntPtr
-    Private Declare Function FreeImage_GetInfo Lib "FreeImage.dll" (ByVal dib As Integer) As IntPtr
+    Private Declare Function FreeImage_GetWidth Lib "FreeImage.dll" (ByVal dib As IntPtr) As UInt32
+    Private Declare Function FreeImage_GetHeight Lib "FreeImage.dll" (ByVal dib As IntPtr) As UInt32
+    Private Declare Function FreeImage_GetBits Lib "FreeImage.dll" (ByVal dib As IntPtr) As IntPtr
+    Private Declare Function FreeImage_GetInfo Lib "FreeImage.dll" (ByVal dib As IntPtr) As IntPtr
     Private Declare Function FreeImage_GetFIFFromFilename Lib "FreeImage.dll" (ByVal filename As String) As FIF
     Public Declare Function FreeImage_GetVersion Lib "FreeImage.dll" () As String
     Public Declare Function FreeImage_GetCopyrightMessage Lib "FreeImage.dll" () As String
-    Private Declare Function SetDIBitsToDevice Lib "gdi32.dll" (ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal SrcX As Integer, ByVal SrcY As Integer, ByVal Scan As Integer, ByVal NumScans As Integer, ByVal Bits As IntPtr, ByVal BitsInfo As IntPtr, ByVal wUsage As Integer) As Integer
+    Private Declare Function SetDIBitsToDevice Lib "gdi32.dll" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal SrcX As Integer, ByVal SrcY As Integer, ByVal Scan As Integer, ByVal NumScans As Integer, ByVal Bits As IntPtr, ByVal BitsInfo As IntPtr, ByVal wUsage As Integer) As Integer
 
     ' FreeImage properties
     Public ReadOnly Property width() As UInt32
@@ -87,7 +87,7 @@ Public Class FreeImage
             ' Copies all rows (start scan 0, count = height) from the DIB's pixel bits to the
             ' bitmap's top left corner, using FreeImage's header. DIB_RGB_COLORS means any color
             ' table holds literal RGB values.
-            SetDIBitsToDevice(lhDC.ToInt32, 0, 0, lBitmap.Width, lBitmap.Height, 0, 0, 0, lBitmap.Height, lBits, lInfo, DIB_RGB_COLORS)
+            SetDIBitsToDevice(lhDC, 0, 0, lBitmap.Width, lBitmap.Height, 0, 0, 0, lBitmap.Height, lBits, lInfo, DIB_RGB_COLORS)
             ' The HDC must be released before the bitmap is used or returned.
             lGraphics.ReleaseHdc(lhDC)
             Return lBitmap
@@ -114,7 +114,7 @@ Public Class FreeImage
         ' FreeImage picks the format from the file name's extension, not from the file's contents.
         Dim lFif As FIF = FreeImage_GetFIFFromFilename(iFileName)
         If lFif = FIF.FIF_UNKNOWN Then Throw New Exception("That file format is unknown.")
-        Dim lFIBimage As Integer = FreeImage_Load(lFif, iFileName, 0)
+        Dim lFIBimage As IntPtr = FreeImage_Load(lFif, iFileName, 0)
         Dim mFreeImage As New FreeImage
         mFreeImage.cIPrStream = IntPtr.Zero
         mFreeImage.cFIBImage = lFIBimage
@@ -137,7 +137,7 @@ Public Class FreeImage
         Dim iPtr As IntPtr = Marshal.AllocHGlobal(b.Length)
         Marshal.Copy(b, 0, iPtr, b.Length)
         Dim ciPrStream As IntPtr = FreeImage_OpenMemory(iPtr, b.Length)
-        Dim ciPrImage As Integer = FreeImage_LoadFromMemory(fif, ciPrStream, 0)
+        Dim ciPrImage As IntPtr = FreeImage_LoadFromMemory(fif, ciPrStream, 0)
         Dim ciFreeImage As New FreeImage
         ' The stream handle is kept so Dispose can close it after the image is unloaded.
         ciFreeImage.cIPrStream = ciPrStream

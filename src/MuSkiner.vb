@@ -423,7 +423,7 @@ Public Class MuSkiner
             Dim MT As FileStream
             ' TGA goes through FreeImage, which loads from a path. The unwrapped data is written
             ' to a temp file, which is deleted once the bitmap exists.
-            Dim TGAPath As String = Path.GetTempPath & "\TempTga.tga"
+            Dim TGAPath As String = Path.Combine(Path.GetTempPath, "TempTga.tga")
             MT = New FileStream(TGAPath, FileMode.Create)
             Dim ReadMT(FSMT.Length - 1) As Byte
             FSMT.Read(ReadMT, 0, ReadMT.Length)

@@ -67,3 +67,47 @@ Public Module Window
         Return CType(Form.MainMenuStrip.Items.Find(Name, True)(0), ToolStripMenuItem)
     End Function
 End Module
+
+Public Module Files
+
+    ''' <summary>
+    ''' Writes a 20 x 10 image whose pixel (x, y) is Pixel(x, y), behind HeaderBytes bytes of its own
+    ''' start, as the Mu files hold it, and returns the file's bytes. The format comes from the
+    ''' extension: TGA is written by hand, uncompressed; OZJ holds a JPEG, OZT a TGA, OZB a BMP.
+    ''' </summary>
+    Public Function WriteImage(ByVal Folder As String, ByVal Name As String) As Byte()
+        Dim Extension As String = IO.Path.GetExtension(Name).ToUpper
+        Dim Bytes As Byte()
+        If Extension = ".TGA" Or Extension = ".OZT" Then
+            Dim Tga As New List(Of Byte)({0, 0, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 20, 0, 10, 0, 24, 32})
+            For Y As Integer = 0 To 9
+                For X As Integer = 0 To 19
+                    Dim Colour As Color = Pixel(X, Y)
+                    Tga.AddRange({Colour.B, Colour.G, Colour.R})
+                Next
+            Next
+            Bytes = Tga.ToArray
+        Else
+            Using Image As New Bitmap(20, 10), Stream As New IO.MemoryStream
+                For Y As Integer = 0 To 9
+                    For X As Integer = 0 To 19
+                        Image.SetPixel(X, Y, Pixel(X, Y))
+                    Next
+                Next
+                Image.Save(Stream, If(Extension = ".BMP" Or Extension = ".OZB", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg))
+                Bytes = Stream.ToArray
+            End Using
+        End If
+        If Extension.StartsWith(".OZ") Then Bytes = Joined(Bytes.Take(If(Extension = ".OZJ", 24, 4)), Bytes)
+        IO.File.WriteAllBytes(IO.Path.Combine(Folder, Name), Bytes)
+        Return Bytes
+    End Function
+
+    Public Function Pixel(ByVal X As Integer, ByVal Y As Integer) As Color
+        Return Color.FromArgb(X * 12, Y * 25, 200 - X * 5)
+    End Function
+
+    Public Function Joined(ByVal First As IEnumerable(Of Byte), ByVal Second As IEnumerable(Of Byte)) As Byte()
+        Return First.Concat(Second).ToArray
+    End Function
+End Module
