@@ -18,8 +18,8 @@ Public Class ListViewSorter
         Else
             ' Column 0 means the item's own Text. Any other index must be below the row's SubItems
             ' count, or this throws.
-            CompareofValue = ListViewX.SubItems(UserSortColumn).ToString
-            ValueofCompare = ListViewY.SubItems(UserSortColumn).ToString
+            CompareofValue = ListViewX.SubItems(UserSortColumn).Text
+            ValueofCompare = ListViewY.SubItems(UserSortColumn).Text
         End If
         If (CompareofValue = ValueofCompare) Then
             Return 0
