@@ -769,7 +769,7 @@ Public Class MuSkiner
         ListaItems.Columns(2).Text = "Type"
         TOpen.Text = "Open"
         TConvert.Text = "Convert"
-        TConvertAndOpen.Text = "Convert e Open"
+        TConvertAndOpen.Text = "Convert and Open"
         Options.Text = "Options"
         Options.LStartFolder.Text = "Starting Folder:"
         Options.MuFiles.Text = "Show only Mu files"
@@ -777,10 +777,10 @@ Public Class MuSkiner
         Options.GImgToMu.Text = "Converting from Img Files to Mu Files"
         Options.ConSame.Text = "Convert to the same directory"
         Options.Ask.Text = "Ask which directory to convert to"
-        Options.Folder.Text = "Always convert to to the directory:"
+        Options.Folder.Text = "Always convert to the directory:"
         Options.ConSameInvert.Text = "Convert to the same directory"
         Options.AskInvert.Text = "Ask which directory to convert to"
-        Options.FolderInvert.Text = "Always convert to to the directory:"
+        Options.FolderInvert.Text = "Always convert to the directory:"
     End Sub
 
     Private Sub BConvert_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BConvert.MouseDown

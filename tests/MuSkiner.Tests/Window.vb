@@ -64,7 +64,9 @@ Public Module Window
     End Sub
 
     Public Function MenuItem(ByVal Form As MuSkiner, ByVal Name As String) As ToolStripMenuItem
-        Return CType(Form.MainMenuStrip.Items.Find(Name, True)(0), ToolStripMenuItem)
+        Dim Items As ToolStripItemCollection = Form.MainMenuStrip.Items
+        If Not Items.ContainsKey(Name) Then Items = CType(Items("MLanguage"), ToolStripMenuItem).DropDownItems
+        Return CType(Items(Name), ToolStripMenuItem)
     End Function
 End Module
 
@@ -110,4 +112,20 @@ Public Module Files
     Public Function Joined(ByVal First As IEnumerable(Of Byte), ByVal Second As IEnumerable(Of Byte)) As Byte()
         Return First.Concat(Second).ToArray
     End Function
+End Module
+
+Public Module OptionsWindow
+
+    ''' <summary>
+    ''' Clicks the Options menu and returns the window it shows.
+    ''' </summary>
+    Public Function ShowOptions(ByVal Form As MuSkiner) As Options
+        MenuItem(Form, "MOptions").PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of Options).Single
+    End Function
+
+    Public Sub Click(ByVal Window As Options, ByVal Name As String)
+        Raise(Find(Of Control)(Window, Name), "OnClick", EventArgs.Empty)
+    End Sub
 End Module
