@@ -84,6 +84,7 @@ Public Class ExpTree
             Node = NextNode
         Loop
         Tree.SelectedNode = Node
+        Node.EnsureVisible()
         Return True
     End Function
 
