@@ -28,9 +28,10 @@ Public Class CShItem
             Return Computer
         End If
         Dim FullPath As String = IO.Path.GetFullPath(ItemPath)
-        If FullPath.Length > IO.Path.GetPathRoot(FullPath).Length Then FullPath = FullPath.TrimEnd(IO.Path.DirectorySeparatorChar)
+        Dim Root As String = IO.Path.GetPathRoot(FullPath)
+        If FullPath.Length > Root.Length Then FullPath = FullPath.TrimEnd(IO.Path.DirectorySeparatorChar)
         Dim Item As CShItem
-        If FullPath = IO.Path.GetPathRoot(FullPath) Then
+        If FullPath = Root Then
             Item = New CShItem(FullPath, FullPath, "Local Disk")
             Item.Disk = True
             Item.Folder = True

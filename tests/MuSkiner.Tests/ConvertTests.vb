@@ -72,8 +72,7 @@ Public Class ConvertTests
             Raise(List(Form), "OnKeyUp", New KeyEventArgs(Keys.Enter))
             Find(Of ExpTree)(Form, "ExpTree1").ExpandANode(MuFolder)
             SelectItems(Form, "tex.OZJ")
-            Raise(List(Form), "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
-            List(Form).ContextMenuStrip.Items("TConvert").PerformClick()
+            RightClick(Form).Items("TConvert").PerformClick()
         End Using
         Assert.Equal(Original, File.ReadAllBytes(Path.Combine(ImgFolder, "tex.jpg")))
     End Sub
@@ -89,8 +88,7 @@ Public Class ConvertTests
             Dim Shown As New List(Of String)
             For Each Name As String In {"a.JPG", "b.PNG", "c.OZT", "d.txt"}
                 SelectItems(Form, Name)
-                Raise(List(Form), "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
-                Dim Menu As ContextMenuStrip = List(Form).ContextMenuStrip
+                Dim Menu As ContextMenuStrip = RightClick(Form)
                 If Menu Is Nothing Then
                     Shown.Add(Name & ": none")
                 Else

@@ -63,6 +63,14 @@ Public Module Window
         Target.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {Args})
     End Sub
 
+    ''' <summary>
+    ''' Right-clicks the list, and returns the context menu it then has.
+    ''' </summary>
+    Public Function RightClick(ByVal Form As MuSkiner) As ContextMenuStrip
+        Raise(List(Form), "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        Return List(Form).ContextMenuStrip
+    End Function
+
     Public Function MenuItem(ByVal Form As MuSkiner, ByVal Name As String) As ToolStripMenuItem
         Dim Items As ToolStripItemCollection = Form.MainMenuStrip.Items
         If Not Items.ContainsKey(Name) Then Items = CType(Items("MLanguage"), ToolStripMenuItem).DropDownItems
@@ -73,8 +81,8 @@ End Module
 Public Module Files
 
     ''' <summary>
-    ''' Writes a 20 x 10 image whose pixel (x, y) is Pixel(x, y), behind HeaderBytes bytes of its own
-    ''' start, as the Mu files hold it, and returns the file's bytes. The format comes from the
+    ''' Writes a 20 x 10 image whose pixel (x, y) is Pixel(x, y), and returns the file's bytes. A Mu
+    ''' file holds the image behind a copy of its first 24 (OZJ) or 4 bytes. The format comes from the
     ''' extension: TGA is written by hand, uncompressed; OZJ holds a JPEG, OZT a TGA, OZB a BMP.
     ''' </summary>
     Public Function WriteImage(ByVal Folder As String, ByVal Name As String) As Byte()
