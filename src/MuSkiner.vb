@@ -676,9 +676,11 @@ Public Class MuSkiner
             FileToOpen = Path.GetFileNameWithoutExtension(ActualSelection.Path) & ".tga"
         End If
 
-        ' Converting re-lists the folder, which clears the selection, so the item at the
-        ' remembered Index is selected again before it is read.
+        ' Converting re-lists the folder, which clears the selection, so the converted image
+        ' is selected when the listed folder holds it, else the item at the remembered Index.
         BConvert.PerformClick()
+        Dim Converted As ListViewItem = ListaItems.FindItemWithText(FileToOpen)
+        If Converted IsNot Nothing Then Index = Converted.Index
 
         ListaItems.Items(Index).Selected = True
         Dim CSI As CShItem = ListaItems.SelectedItems(0).Tag
