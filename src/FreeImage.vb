@@ -8,6 +8,7 @@ Public Class FreeImage
     Private Const DIB_RGB_COLORS As Integer = 0
     Private cFIBImage As IntPtr
     Private cIPrStream As IntPtr
+    Private cIPrBuffer As IntPtr
 
     ' API Functions
     Public Enum FIF
@@ -36,7 +37,7 @@ Public Class FreeImage
         FIF_PSD = 20
         FIF_CUT = 21
         FIF_XBM = 22
-        FIF_XPM = 2
+        FIF_XPM = 23
     End Enum
 
     Private Declare Function FreeImage_Load Lib "FreeImage.dll" (ByVal format As FIF, ByVal filename As String, ByVal flags As Integer) As IntPtr
@@ -49,8 +50,10 @@ Public Class FreeImage
     Private Declare Function FreeImage_GetBits Lib "FreeImage.dll" (ByVal dib As IntPtr) As IntPtr
     Private Declare Function FreeImage_GetInfo Lib "FreeImage.dll" (ByVal dib As IntPtr) As IntPtr
     Private Declare Function FreeImage_GetFIFFromFilename Lib "FreeImage.dll" (ByVal filename As String) As FIF
-    Public Declare Function FreeImage_GetVersion Lib "FreeImage.dll" () As String
-    Public Declare Function FreeImage_GetCopyrightMessage Lib "FreeImage.dll" () As String
+    ' Both return the library's own static text, which is read with Marshal.PtrToStringAnsi and
+    ' never freed.
+    Public Declare Function FreeImage_GetVersion Lib "FreeImage.dll" () As IntPtr
+    Public Declare Function FreeImage_GetCopyrightMessage Lib "FreeImage.dll" () As IntPtr
     Private Declare Function SetDIBitsToDevice Lib "gdi32.dll" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal SrcX As Integer, ByVal SrcY As Integer, ByVal Scan As Integer, ByVal NumScans As Integer, ByVal Bits As IntPtr, ByVal BitsInfo As IntPtr, ByVal wUsage As Integer) As Integer
 
     ' FreeImage properties
@@ -68,9 +71,11 @@ Public Class FreeImage
     ' Dispose
     Public Sub Dispose() Implements IDisposable.Dispose
         FreeImage_Unload(cFIBImage)
-        ' Only images made by FromBitmap hold a memory stream. FromFile leaves it at Zero, so the
-        ' close is skipped. The stream is closed only after the image is unloaded.
+        ' Only images made by FromBitmap hold a memory stream and its buffer. FromFile leaves both
+        ' at Zero, so they are skipped. The stream is closed only after the image is unloaded,
+        ' and its buffer is freed last.
         If Not cIPrStream.Equals(IntPtr.Zero) Then FreeImage_CloseMemory(cIPrStream)
+        If Not cIPrBuffer.Equals(IntPtr.Zero) Then Marshal.FreeHGlobal(cIPrBuffer)
     End Sub
 
     ' FreeImage methods
@@ -90,6 +95,7 @@ Public Class FreeImage
             SetDIBitsToDevice(lhDC, 0, 0, lBitmap.Width, lBitmap.Height, 0, 0, 0, lBitmap.Height, lBits, lInfo, DIB_RGB_COLORS)
             ' The HDC must be released before the bitmap is used or returned.
             lGraphics.ReleaseHdc(lhDC)
+            lGraphics.Dispose()
             Return lBitmap
         Catch ex As Exception
             Throw ex
@@ -139,8 +145,10 @@ Public Class FreeImage
         Dim ciPrStream As IntPtr = FreeImage_OpenMemory(iPtr, b.Length)
         Dim ciPrImage As IntPtr = FreeImage_LoadFromMemory(fif, ciPrStream, 0)
         Dim ciFreeImage As New FreeImage
-        ' The stream handle is kept so Dispose can close it after the image is unloaded.
+        ' The stream handle and its buffer are kept so Dispose can release them after the image
+        ' is unloaded.
         ciFreeImage.cIPrStream = ciPrStream
+        ciFreeImage.cIPrBuffer = iPtr
         ciFreeImage.cFIBImage = ciPrImage
         Return ciFreeImage
     End Function

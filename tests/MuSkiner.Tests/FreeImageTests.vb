@@ -18,6 +18,7 @@ Public Class FreeImageTests
                 End Using
             Next
             Assert.ThrowsAny(Of Exception)(Function() FreeImage.FromBitmap(Source, Imaging.ImageFormat.Png))
+            Assert.StartsWith("3.", Runtime.InteropServices.Marshal.PtrToStringAnsi(FreeImage.FreeImage_GetVersion()))
         End Using
     End Sub
 End Class
