@@ -42,8 +42,9 @@ Public Class MuSkiner
             End If
 
             Dim CSI As CShItem = ListaItems.SelectedItems(0).Tag
-            ' Taken before deletion so the folder can be re-listed afterwards.
-            Dim ParentFolder As String = Directory.GetParent(CSI.Path).ToString
+            ' Taken before deletion so the folder can be re-listed afterwards. A drive has no parent,
+            ' so My Computer, which lists it, is re-listed instead.
+            Dim ParentFolder As String = If(Directory.GetParent(CSI.Path)?.ToString, CShItem.strMyComputer)
 
             If e.KeyCode = Keys.Delete Then
                 Dim response As MsgBoxResult = Nothing
@@ -64,8 +65,9 @@ Public Class MuSkiner
                     For A = 0 To ListaItems.SelectedItems.Count - 1 Step 1
                         Item = ListaItems.SelectedItems(A).Tag
                         Dim PathName As String = Path.GetDirectoryName(Item.Path)
-                        ' Files are deleted directly and do not go to the Recycle Bin.
-                        File.Delete(Item.Path)
+                        ' Files are deleted directly and do not go to the Recycle Bin. Folders and
+                        ' drives are left.
+                        If Not Item.IsFolder Then File.Delete(Item.Path)
                     Next A
 
                     Dim Parent As CShItem = CShItem.GetCShItem(ParentFolder)
@@ -476,6 +478,7 @@ Public Class MuSkiner
         ElseIf ListaItems.Sorting = SortOrder.Descending Then
             CS = New ListViewSorter(e.Column, SortOrder.Ascending)
         End If
+        ListaItems.Sorting = CS.UserSortOrder
         ListaItems.ListViewItemSorter = CS
     End Sub
 

@@ -35,19 +35,32 @@ Public Class WindowTests
         For Each Name As String In {"a.txt", "b.txt", "c.txt"}
             File.WriteAllText(Path.Combine(Folder, Name), Name)
         Next
+        Directory.CreateDirectory(Path.Combine(Folder, "d"))
         Using Form As MuSkiner = Open()
-            SelectItems(Form, "a.txt", "b.txt")
+            SelectItems(Form, "a.txt", "b.txt", "d")
             Setting("Language", "Klingon")
             Dim Answer As New Answerer("Yes")
             Raise(List(Form), "OnKeyUp", New KeyEventArgs(Keys.Delete))
             Assert.False(Answer.Asked)
-            Assert.Equal({"a.txt", "b.txt", "c.txt"}, Names(Form))
+            Assert.Equal({"a.txt", "b.txt", "c.txt", "d"}, Names(Form))
 
+            ' Folders are left: only the selected files go.
             Setting("Language", "English")
             Raise(List(Form), "OnKeyUp", New KeyEventArgs(Keys.Delete))
             Assert.True(Answer.Asked)
-            Assert.Equal({"c.txt"}, Names(Form))
+            Assert.Equal({"c.txt", "d"}, Names(Form))
             Assert.Equal({Path.Combine(Folder, "c.txt")}, Directory.GetFiles(Folder))
+
+            ' A drive under My Computer has no parent folder: keys on it list My Computer again.
+            Dim Tree As TreeView = Find(Of Control)(Form, "ExpTree1").Controls(0)
+            Tree.SelectedNode = Tree.Nodes(0)
+            Dim Drive As String = Path.GetPathRoot(Folder)
+            SelectItems(Form, Drive)
+            Raise(List(Form), "OnKeyUp", New KeyEventArgs(Keys.Down))
+            Answer = New Answerer("Yes")
+            Raise(List(Form), "OnKeyUp", New KeyEventArgs(Keys.Delete))
+            Assert.True(Answer.Asked)
+            Assert.Contains(Drive, Names(Form))
         End Using
     End Sub
 
@@ -60,6 +73,8 @@ Public Class WindowTests
         Using Form As MuSkiner = Open()
             Raise(List(Form), "OnColumnClick", New ColumnClickEventArgs(0))
             Assert.Equal({"c.txt", "b.bmp.txt", "a.txt"}, Names(Form))
+            Raise(List(Form), "OnColumnClick", New ColumnClickEventArgs(0))
+            Assert.Equal({"a.txt", "b.bmp.txt", "c.txt"}, Names(Form))
             Raise(List(Form), "OnColumnClick", New ColumnClickEventArgs(1))
             Assert.Equal({"b.bmp.txt", "c.txt", "a.txt"}, Names(Form))
         End Using
