@@ -414,9 +414,11 @@ Public Class MuSkiner
 
             ' Skipping the 24-byte header makes the stream start at the JPEG data.
             ms.Write(ReadMJ, 24, ReadMJ.Length - 24)
+            ms.Position = 0
 
+            ' A copy is shown, so the image no longer needs the stream that is closed next.
             Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(ms)
-            Pic.Image = img
+            Pic.Image = New Bitmap(img)
             ms.Close()
 
         ElseIf UpperExtension = ".OZT" Then
@@ -449,9 +451,10 @@ Public Class MuSkiner
             FSMB.Close()
 
             ms.Write(ReadMB, 4, ReadMB.Length - 4)
+            ms.Position = 0
 
             Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(ms)
-            Pic.Image = img
+            Pic.Image = New Bitmap(img)
             ms.Close()
         ElseIf UpperExtension = ".TGA" Then
             Dim TGAPic As FreeImage
@@ -680,9 +683,10 @@ Public Class MuSkiner
         End If
 
         ' Converting re-lists the folder, which clears the selection, so the converted image
-        ' is selected when the listed folder holds it, else the item at the remembered Index.
+        ' is selected when the listed folder holds that exact name, else the item at the
+        ' remembered Index.
         BConvert.PerformClick()
-        Dim Converted As ListViewItem = ListaItems.FindItemWithText(FileToOpen)
+        Dim Converted As ListViewItem = ListaItems.FindItemWithText(FileToOpen, False, 0, False)
         If Converted IsNot Nothing Then Index = Converted.Index
 
         ListaItems.Items(Index).Selected = True
