@@ -230,7 +230,8 @@ Public Class MuSkiner
                     End If
                 Next B
 
-                Dim ParentFolder As String = Directory.GetParent(Parent.Path).ToString
+                ' Drives under My Computer have no parent, so My Computer is re-listed for them.
+                Dim ParentFolder As String = If(Directory.GetParent(Parent.Path)?.ToString, CShItem.strMyComputer)
                 Dim ParentCSI As CShItem = CShItem.GetCShItem(ParentFolder)
 
                 ExpTree1_ExpTreeNodeSelected(ParentFolder, ParentCSI)
