@@ -64,7 +64,6 @@ Public Class MuSkiner
 
                     For A = 0 To ListaItems.SelectedItems.Count - 1 Step 1
                         Item = ListaItems.SelectedItems(A).Tag
-                        Dim PathName As String = Path.GetDirectoryName(Item.Path)
                         ' Files are deleted directly and do not go to the Recycle Bin. Folders and
                         ' drives are left.
                         If Not Item.IsFolder Then File.Delete(Item.Path)
@@ -246,9 +245,6 @@ Public Class MuSkiner
         ' appended, and FileMode.Create overwrites an existing target. Any extension other than
         ' the six handled ones writes nothing.
         Dim UpperExtension As String = Path.GetExtension(FullPath).ToUpper
-        Dim FileNameInitial As String = Path.GetFileNameWithoutExtension(FullPath)
-        Dim Folders As String = Path.GetDirectoryName(FullPath)
-        Dim MuToImg_Folder As String = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Mu Skiner").GetValue("MuToImg")
 
         If UpperExtension = ".OZJ" Then
             'Se não existe a criar
@@ -298,8 +294,6 @@ Public Class MuSkiner
         '####################################
         '.jpg.m_u & .tga.m_u & .bmp.m_u
         '####################################
-
-        Dim Img_Folder As String = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Mu Skiner").GetValue("ImgToMu")
 
         If UpperExtension = ".JPG" Then
             'Se não existe a criar
