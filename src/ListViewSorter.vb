@@ -11,19 +11,19 @@ Public Class ListViewSorter
         ' Cast the objects to be compared to ListViewItem objects.
         ListViewX = CType(x, ListViewItem)
         ListViewY = CType(y, ListViewItem)
-        Dim CompareofValue, ValueofCompare As String
+        Dim TextX, TextY As String
         If UserSortColumn = 0 Then
-            CompareofValue = ListViewX.Text
-            ValueofCompare = ListViewY.Text
+            TextX = ListViewX.Text
+            TextY = ListViewY.Text
         Else
             ' Column 0 means the item's own Text. Any other index must be below the row's SubItems
             ' count, or this throws.
-            CompareofValue = ListViewX.SubItems(UserSortColumn).Text
-            ValueofCompare = ListViewY.SubItems(UserSortColumn).Text
+            TextX = ListViewX.SubItems(UserSortColumn).Text
+            TextY = ListViewY.SubItems(UserSortColumn).Text
         End If
-        If (CompareofValue = ValueofCompare) Then
+        If (TextX = TextY) Then
             Return 0
-        ElseIf (CompareofValue > ValueofCompare) Then
+        ElseIf (TextX > TextY) Then
             If (UserSortOrder = SortOrder.Ascending) Then
                 Return 1
             ElseIf UserSortOrder = SortOrder.Descending Then
@@ -32,7 +32,7 @@ Public Class ListViewSorter
                 ' With SortOrder.None every pair counts as equal, so no order is imposed.
                 Return 0
             End If
-        ElseIf (CompareofValue < ValueofCompare) Then
+        ElseIf (TextX < TextY) Then
             If (UserSortOrder = SortOrder.Ascending) Then
                 Return -1
             ElseIf UserSortOrder = SortOrder.Descending Then
