@@ -95,7 +95,7 @@ Public Class MuSkiner
 
             Dim MuToImg As String = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Mu Skiner").GetValue("MuToImg")
             Dim ImgToMu As String = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Mu Skiner").GetValue("ImgToMu")
-            Dim Final_Folder As String = Nothing
+            Dim NewPath As String = Nothing
 
             If ListaItems.SelectedItems.Count = 1 Then
                 Dim CSI As CShItem = ListaItems.SelectedItems(0).Tag
@@ -106,35 +106,35 @@ Public Class MuSkiner
                         ' The target is a base path without an extension. For example,
                         ' C:\Mu\Data\tex.OZJ gives C:\Mu\Data\tex, and Convert then writes
                         ' C:\Mu\Data\tex.jpg beside the source.
-                        Final_Folder = Path.GetDirectoryName(CSI.Path) & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                        NewPath = Path.GetDirectoryName(CSI.Path) & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                     ElseIf MuToImg = "Ask" Then
                         Dim DFR As Windows.Forms.DialogResult = FolderBrowser.ShowDialog
                         If DFR = DialogResult.OK Then
-                            Final_Folder = FolderBrowser.SelectedPath & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                            NewPath = FolderBrowser.SelectedPath & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                         End If
                     ElseIf MuToImg <> "ConSame" And MuToImg <> "Ask" Then
-                        Final_Folder = MuToImg & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                        NewPath = MuToImg & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                     End If
 
-                    ' Cancelling the folder dialog leaves Final_Folder Nothing, so nothing is
+                    ' Cancelling the folder dialog leaves NewPath Nothing, so nothing is
                     ' converted, but the list is still re-listed.
-                    If Final_Folder IsNot Nothing Then Convert(CSI.Path, Final_Folder)
+                    If NewPath IsNot Nothing Then Convert(CSI.Path, NewPath)
 
                     Dim Parent As CShItem = CShItem.GetCShItem(Directory.GetParent(CSI.Path).ToString)
                     ExpTree1_ExpTreeNodeSelected(Directory.GetParent(CSI.Path).ToString, Parent)
                 ElseIf extension = ".JPG" Or extension = ".TGA" Or extension = ".BMP" Then
                     If ImgToMu = "ConSame" Then
-                        Final_Folder = Path.GetDirectoryName(CSI.Path) & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                        NewPath = Path.GetDirectoryName(CSI.Path) & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                     ElseIf ImgToMu = "Ask" Then
                         Dim DFR As Windows.Forms.DialogResult = FolderBrowser.ShowDialog
                         If DFR = DialogResult.OK Then
-                            Final_Folder = FolderBrowser.SelectedPath & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                            NewPath = FolderBrowser.SelectedPath & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                         End If
                     ElseIf ImgToMu <> "ConSame" And ImgToMu <> "Ask" Then
-                        Final_Folder = ImgToMu & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
+                        NewPath = ImgToMu & "\" & Path.GetFileNameWithoutExtension(CSI.Path)
                     End If
 
-                    If Final_Folder IsNot Nothing Then Convert(CSI.Path, Final_Folder)
+                    If NewPath IsNot Nothing Then Convert(CSI.Path, NewPath)
 
                     Dim Parent As CShItem = CShItem.GetCShItem(Directory.GetParent(CSI.Path).ToString)
                     ExpTree1_ExpTreeNodeSelected(Directory.GetParent(CSI.Path).ToString, Parent)
@@ -197,7 +197,7 @@ Public Class MuSkiner
 
                 ' The first selected item's folder is used for the refresh; every item comes from
                 ' the one folder the list is showing.
-                Dim Parent As CShItem = ListaItems.SelectedItems(0).Tag
+                Dim FirstItem As CShItem = ListaItems.SelectedItems(0).Tag
 
                 Dim B As Short
                 Dim CSI2 As CShItem
@@ -207,30 +207,30 @@ Public Class MuSkiner
                     extension2 = Path.GetExtension(CSI2.Path).ToUpper
                     If CSI2.IsFolder = False And (extension2 = ".OZJ" Or extension2 = ".OZT" Or extension2 = ".OZB") Then
                         If MuToImg = "ConSame" Then
-                            Final_Folder = Path.GetDirectoryName(CSI2.Path) & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = Path.GetDirectoryName(CSI2.Path) & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         ElseIf MuToImg = "Ask" Then
-                            Final_Folder = MuAlternative & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = MuAlternative & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         ElseIf MuToImg <> "ConSame" And MuToImg <> "Ask" Then
-                            Final_Folder = MuToImg & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = MuToImg & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         End If
                         ' With "Ask", a cancelled dialog leaves MuAlternative Nothing, and every
                         ' Mu file in the selection is then skipped.
-                        If MuToImg <> "Ask" Or MuAlternative IsNot Nothing Then Convert(CSI2.Path, Final_Folder)
+                        If MuToImg <> "Ask" Or MuAlternative IsNot Nothing Then Convert(CSI2.Path, NewPath)
                     ElseIf CSI2.IsFolder = False And (extension2 = ".JPG" Or extension2 = ".TGA" Or extension2 = ".BMP") Then
                         If ImgToMu = "ConSame" Then
-                            Final_Folder = Path.GetDirectoryName(CSI2.Path) & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = Path.GetDirectoryName(CSI2.Path) & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         ElseIf ImgToMu = "Ask" Then
-                            Final_Folder = ImgAlternative & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = ImgAlternative & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         ElseIf ImgToMu <> "ConSame" And ImgToMu <> "Ask" Then
-                            Final_Folder = ImgToMu & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
+                            NewPath = ImgToMu & "\" & Path.GetFileNameWithoutExtension(CSI2.Path)
                         End If
                         ' The image files follow the same rule with ImgAlternative.
-                        If ImgToMu <> "Ask" Or ImgAlternative IsNot Nothing Then Convert(CSI2.Path, Final_Folder)
+                        If ImgToMu <> "Ask" Or ImgAlternative IsNot Nothing Then Convert(CSI2.Path, NewPath)
                     End If
                 Next B
 
                 ' Drives under My Computer have no parent, so My Computer is re-listed for them.
-                Dim ParentFolder As String = If(Directory.GetParent(Parent.Path)?.ToString, CShItem.strMyComputer)
+                Dim ParentFolder As String = If(Directory.GetParent(FirstItem.Path)?.ToString, CShItem.strMyComputer)
                 Dim ParentCSI As CShItem = CShItem.GetCShItem(ParentFolder)
 
                 ExpTree1_ExpTreeNodeSelected(ParentFolder, ParentCSI)
@@ -304,17 +304,17 @@ Public Class MuSkiner
             ' image. A 976-byte JPG becomes a 1,000-byte OZJ, and converting that back yields the
             ' same 976 bytes. VB array bounds are inclusive, so the array has 25 elements; only 24
             ' are written.
-            Dim Create(24) As Byte
+            Dim Header(24) As Byte
 
             'Copio o cabeçalho antes de apagar
-            FSJ.Read(Create, 0, 24)
+            FSJ.Read(Header, 0, 24)
             'Volto a zero
             FSJ.Position = 0
             'Leio o ficheiro até o fim
             FSJ.Read(ReadJ, 0, ReadJ.Length)
 
             'Escrevo o cabeçalho
-            J.Write(Create, 0, 24)
+            J.Write(Header, 0, 24)
             'Escrevo o ficheiro
             J.Write(ReadJ, 0, ReadJ.Length)
 
@@ -329,17 +329,17 @@ Public Class MuSkiner
             Dim ReadT(FST.Length - 1) As Byte
             ' TGA to OZT prepends a copy of the TGA's first 4 bytes, so a 496-byte TGA becomes 500
             ' bytes.
-            Dim Create(4) As Byte
+            Dim Header(4) As Byte
 
             'Copio o cabeçalho antes de apagar
-            FST.Read(Create, 0, 4)
+            FST.Read(Header, 0, 4)
             'Volto a zero
             FST.Position = 0
             'Leio o ficheiro até o fim
             FST.Read(ReadT, 0, ReadT.Length)
 
             'Escrevo o cabeçalho
-            T.Write(Create, 0, 4)
+            T.Write(Header, 0, 4)
             'Escrevo o ficheiro
             T.Write(ReadT, 0, ReadT.Length)
 
@@ -353,17 +353,17 @@ Public Class MuSkiner
             Dim B As New FileStream(NewPath & ".OZB", FileMode.Create)
             Dim ReadB(FSB.Length - 1) As Byte
             ' BMP to OZB prepends a copy of the BMP's first 4 bytes in the same way.
-            Dim Create(4) As Byte
+            Dim Header(4) As Byte
 
             'Copio o cabeçalho antes de apagar
-            FSB.Read(Create, 0, 4)
+            FSB.Read(Header, 0, 4)
             'Volto a zero
             FSB.Position = 0
             'Leio o ficheiro até o fim
             FSB.Read(ReadB, 0, ReadB.Length)
 
             'Escrevo o cabeçalho
-            B.Write(Create, 0, 4)
+            B.Write(Header, 0, 4)
             'Escrevo o ficheiro
             B.Write(ReadB, 0, ReadB.Length)
 
